@@ -41,7 +41,7 @@ Public Class AuditPurge
 
         ' Only the branch for the configured database runs, on a connection that must already be
         ' open. Database errors are logged, not thrown.
-        If My.Settings.DatabaseType = DatabaseTypes.MySQL Then
+        If My.Settings.DatabaseType = DBType.MySQL Then
 
             Dim CMD_MySQL_Delete As MySqlCommand = New MySqlCommand(SQL_DELETE, _db_MySql)
             CMD_MySQL_Delete.Parameters.Add(New MySqlParameter("@Now", dt))
@@ -53,7 +53,7 @@ Public Class AuditPurge
 
         End If
 
-        If My.Settings.DatabaseType = DatabaseTypes.MicrosoftSQL Then
+        If My.Settings.DatabaseType = DBType.MSSQL Then
 
             Dim CMD_MSSQL_Delete As SqlCommand = New SqlCommand(SQL_DELETE, _db_MSSQL)
             CMD_MSSQL_Delete.Parameters.Add(New SqlParameter("@Now", dt))
@@ -65,7 +65,7 @@ Public Class AuditPurge
 
         End If
 
-        If My.Settings.DatabaseType = DatabaseTypes.MicrosoftJetAccess Then
+        If My.Settings.DatabaseType = DBType.Access Then
 
             Dim CMD_Details_DeleteAudit As OleDbCommand = New OleDbCommand(SQL_DELETE, _db_Access)
             CMD_Details_DeleteAudit.Parameters.Add(New OleDbParameter("@Now", dt))

@@ -34,12 +34,13 @@ Module DatabaseInterface
     Private bConnectedOK As Boolean
     Private _DatabaseType As DBType = DBType.MySQL ' set to MySQL as this is the default
     ''' <summary>
-    ''' All three connection objects exist from start-up. Only the one matching _DatabaseType is
-    ''' ever opened or used by the methods below.
+    ''' The MySQL and MSSQL connection objects exist from start-up; the Access one is made by
+    ''' dbConnect, as OLE DB cannot be created where it is missing (Mono). Only the one matching
+    ''' _DatabaseType is ever opened or used by the methods below.
     ''' </summary>
     Public _db_MySql As New MySqlConnection
     Public _db_MSSQL As New SqlConnection
-    Public _db_Access As New OleDbConnection
+    Public _db_Access As OleDbConnection
 
     Private Function getConnectionString() As String
 
@@ -52,6 +53,7 @@ Module DatabaseInterface
             Dim Settings As New MySqlConnectionStringBuilder
 
             Settings.Server = My.Settings.mySQLHost
+            Settings.Port = My.Settings.mySQLPort
             Settings.Database = My.Settings.mySQLDatabase
             Settings.UserID = My.Settings.mySQLUsername
             Settings.Password = My.Settings.mySQLPassword
@@ -166,7 +168,7 @@ Module DatabaseInterface
             End Try
 
         ElseIf _DatabaseType = DBType.Access Then
-            _db_Access.ConnectionString = connectionString
+            _db_Access = New OleDbConnection(connectionString)
             Try
                 _db_Access.Open()
             Catch ex As Exception

@@ -1,0 +1,25 @@
+Public Class SettingsTests
+
+    <Fact>
+    Public Sub SettingsDialogSavesAndShowsAgain()
+        TestEnv.Reset()
+        Dim dlg As New frmSettings
+        dlg.Show()
+        dlg.txtAudioDirectory.Text = "/tmp/saved-audio"
+        dlg.txtCartNumber.Text = "4321"
+        dlg.chkDetectMarkers.Checked = True
+        dlg.RadioMono.Checked = True
+        dlg.ListBoxFolders.Items.Add("/tmp/sync-a")
+        dlg.btnSave.PerformClick()
+        Assert.Equal("/tmp/saved-audio", My.Settings.audioDirectory)
+        Dim again As New frmSettings
+        again.Show()
+        Assert.Equal("/tmp/saved-audio", again.txtAudioDirectory.Text)
+        Assert.Equal("4321", again.txtCartNumber.Text)
+        Assert.True(again.chkDetectMarkers.Checked)
+        Assert.True(again.RadioMono.Checked)
+        Assert.Equal("/tmp/sync-a", again.ListBoxFolders.Items(0))
+        again.Close()
+    End Sub
+
+End Class
