@@ -168,7 +168,8 @@ Namespace Un4seen.Bass.AddOn.Enc
 
         Public Overrides Function [Stop]() As Boolean
             If Not MyBase.Stop() Then Return False
-            Dim info As New ProcessStartInfo("lame", String.Format("--quiet -q {0} -b {1} ""{2}"" ""{3}""", CInt(LAME_Quality), LAME_Bitrate, WavePath, OutputFile))
+            ' lame gets native paths: callers join them with "\", which Mono maps only for its own IO.
+            Dim info As New ProcessStartInfo("lame", String.Format("--quiet -q {0} -b {1} ""{2}"" ""{3}""", CInt(LAME_Quality), LAME_Bitrate, WavePath, OutputFile).Replace("\"c, Path.DirectorySeparatorChar))
             info.UseShellExecute = False
             Using lame As Process = Process.Start(info)
                 lame.WaitForExit()

@@ -11,6 +11,13 @@ Public Class MainFormTests
             Assert.Equal(ImportDir, frm.lblPath.Text)
             File.WriteAllText(Path.Combine(ImportDir, "new.txt"), "x")
             Assert.True(WaitFor(Function() frm.lstboxResults.Items.Contains("new.txt"), 10))
+            ' The watcher stops while the folder is gone and starts again when it is back.
+            Directory.Delete(ImportDir, True)
+            WaitFor(Function() False, 7)
+            Directory.CreateDirectory(ImportDir)
+            WaitFor(Function() False, 7)
+            File.WriteAllText(Path.Combine(ImportDir, "back.txt"), "x")
+            Assert.True(WaitFor(Function() frm.lstboxResults.Items.Contains("back.txt"), 2))
         Finally
             frm.Close()
         End Try
