@@ -10,6 +10,10 @@ Public Class SettingsTests
         dlg.chkDetectMarkers.Checked = True
         dlg.RadioMono.Checked = True
         dlg.ListBoxFolders.Items.Add("/tmp/sync-a")
+        dlg.ListBoxFolders.Items.Add("/tmp/sync-b")
+        dlg.TabControl1.SelectedTab = dlg.TabPage3
+        dlg.ListBoxFolders.SelectedIndex = 1
+        dlg.ButtonDelete.PerformClick()
         dlg.btnSave.PerformClick()
         Assert.Equal("/tmp/saved-audio", My.Settings.audioDirectory)
         Dim again As New frmSettings
@@ -18,7 +22,7 @@ Public Class SettingsTests
         Assert.Equal("4321", again.txtCartNumber.Text)
         Assert.True(again.chkDetectMarkers.Checked)
         Assert.True(again.RadioMono.Checked)
-        Assert.Equal("/tmp/sync-a", again.ListBoxFolders.Items(0))
+        Assert.Equal({"/tmp/sync-a"}, again.ListBoxFolders.Items.Cast(Of String).ToArray())
         again.Close()
     End Sub
 
