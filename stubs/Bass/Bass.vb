@@ -34,10 +34,8 @@ Namespace Un4seen.Bass
         BASS_ERROR_FILEOPEN = 2
         BASS_ERROR_HANDLE = 5
         BASS_ERROR_FORMAT = 6
-        BASS_ERROR_CREATE = 33
         BASS_ERROR_NOTAVAIL = 37
         BASS_ERROR_FILEFORM = 41
-        BASS_ERROR_UNKNOWN = -1
     End Enum
 
     Public Class BASS_CHANNELINFO

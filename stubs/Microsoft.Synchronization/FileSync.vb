@@ -66,9 +66,6 @@ Namespace Microsoft.Synchronization
 
     Public Enum SyncDirectionOrder
         Upload
-        Download
-        UploadAndDownload
-        DownloadAndUpload
     End Enum
 
     Public Class SyncOperationStatistics
@@ -85,11 +82,10 @@ Namespace Microsoft.Synchronization
 
         ''' <summary>
         ''' Upload copies from the local to the remote folder; a file counts as another version when
-        ''' its size or last write time differ. Only Upload is wired by the callers.
+        ''' its size or last write time differ.
         ''' </summary>
         Public Function Synchronize() As SyncOperationStatistics
             Dim stats As New SyncOperationStatistics
-            If Direction <> SyncDirectionOrder.Upload Then Throw New NotSupportedException("Only Upload is supported")
             For Each relativePath As String In LocalProvider.Files
                 If RemoteProvider.IsExcluded(relativePath) Then Continue For
                 Dim source As New FileInfo(Path.Combine(LocalProvider.Folder, relativePath))
