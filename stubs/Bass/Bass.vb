@@ -300,10 +300,12 @@ Namespace Un4seen.Bass
                     chan.OrigRes = reader.WaveFormat.BitsPerSample
                     For Each chunk As RiffChunk In reader.ExtraChunks
                         If chunk.IdentifierAsString = "cart" Then
+                            ' Padded with nulls to the chunk's full 2048-byte fixed part.
                             Dim data As Byte() = reader.GetChunkData(chunk)
-                            chan.CartChunk = Marshal.AllocHGlobal(Math.Max(data.Length, 2048))
-                            Marshal.Copy(New Byte(Math.Max(data.Length, 2048) - 1) {}, 0, chan.CartChunk, Math.Max(data.Length, 2048))
-                            Marshal.Copy(data, 0, chan.CartChunk, data.Length)
+                            Dim padded(Math.Max(data.Length, 2048) - 1) As Byte
+                            data.CopyTo(padded, 0)
+                            chan.CartChunk = Marshal.AllocHGlobal(padded.Length)
+                            Marshal.Copy(padded, 0, chan.CartChunk, padded.Length)
                         End If
                     Next
                 ElseIf Encoding.ASCII.GetString(head, 0, 3) = "ID3" OrElse (head(0) = &HFF AndAlso (head(1) And &HE0) = &HE0) Then

@@ -1,14 +1,4 @@
-Imports ImportEnginev4.Brasatec.Importers
-
 Public Class AudioImportTests
-
-    Private Shared Function Import(ByVal file As String) As Boolean
-        Return New AudioImporter().ImportFile(file)
-    End Function
-
-    Private Shared Function Cart(ByVal number As String) As DataRow
-        Return Row("SELECT * FROM audio WHERE Cart_Number = @p0", number)
-    End Function
 
     <Fact>
     Public Sub CartChunkWavBecomesCutIdCart()

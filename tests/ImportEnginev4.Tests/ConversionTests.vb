@@ -1,4 +1,3 @@
-Imports ImportEnginev4.Brasatec.Importers
 Imports NAudio.Wave
 
 Public Class ConversionTests
@@ -12,9 +11,9 @@ Public Class ConversionTests
         My.Settings.Converter_NormalizeLevel = -6
         Dim file As String = Path.Combine(ImportDir, "Conv Artist - Conv Title.wav")
         MakeWav(file, 1, 0, 1, loud:=0.25, rate:=48000)
-        Assert.True(New AudioImporter().ImportFile(file))
+        Assert.True(Import(file))
         Assert.False(IO.File.Exists(file))
-        Assert.Equal("Conv Title", Row("SELECT * FROM audio WHERE Cart_Number = '1000'")("Description"))
+        Assert.Equal("Conv Title", Cart("1000")("Description"))
         Using reader As New WaveFileReader(Path.Combine(AudioDir, "1000.WAV"))
             Assert.Equal(22050, reader.WaveFormat.SampleRate)
             Assert.Equal(1, reader.WaveFormat.Channels)
@@ -38,13 +37,13 @@ Public Class ConversionTests
         My.Settings.Converter_Bitrate = 192
         Dim file As String = Path.Combine(ImportDir, "tone.wav")
         MakeWav(file, 1, 0, 1)
-        Assert.True(New AudioImporter().ImportFile(file))
+        Assert.True(Import(file))
         Dim mp3 As Byte() = IO.File.ReadAllBytes(Path.Combine(AudioDir, "1000.MP3"))
         ' MPEG-1 layer III frame header; bitrate index 11 is 192 kbit/s.
         Assert.Equal(&HFF, mp3(0))
         Assert.Equal(&HFB, mp3(1))
         Assert.Equal(11, mp3(2) >> 4)
-        Assert.Equal("1000.MP3", Row("SELECT * FROM audio WHERE Cart_Number = '1000'")("Audio_FileName"))
+        Assert.Equal("1000.MP3", Cart("1000")("Audio_FileName"))
     End Sub
 
 End Class

@@ -1,5 +1,3 @@
-Imports ImportEnginev4.Brasatec.Importers
-
 Public Class ExcelLookupTests
 
     ''' <summary>A one-sheet .xls (a plain BIFF2 stream) with the given rows of texts and numbers.</summary>
@@ -32,18 +30,18 @@ Public Class ExcelLookupTests
                 {"Other Title", "Other Artist", 1.0, "x", "y", "other.wav"})
         MakeWav(Path.Combine(ImportDir, "song.wav"), 1, 0, 1)
         MakeWav(Path.Combine(ImportDir, "Name Artist - Name Title.wav"), 1, 0, 1)
-        Assert.True(New AudioImporter().ImportFile(Path.Combine(ImportDir, "song.wav")))
-        Assert.True(New AudioImporter().ImportFile(Path.Combine(ImportDir, "Name Artist - Name Title.wav")))
-        Dim found As DataRow = Row("SELECT * FROM audio WHERE Cart_Number = '1000'")
+        Assert.True(Import(Path.Combine(ImportDir, "song.wav")))
+        Assert.True(Import(Path.Combine(ImportDir, "Name Artist - Name Title.wav")))
+        Dim found As DataRow = Cart("1000")
         Assert.Equal("The Artist", found("Artist"))
         Assert.Equal("The Title", found("Description"))
         Assert.Equal(7500, found("marker_Intro"))
-        Assert.Equal("Name Artist", Row("SELECT * FROM audio WHERE Cart_Number = '1001'")("Artist"))
+        Assert.Equal("Name Artist", Cart("1001")("Artist"))
         ' A missing workbook is skipped.
         My.Settings.RMExcelFile = Path.Combine(Root, "missing.xls")
         MakeWav(Path.Combine(ImportDir, "song.wav"), 1, 0, 1)
-        Assert.True(New AudioImporter().ImportFile(Path.Combine(ImportDir, "song.wav")))
-        Assert.Equal("song", Row("SELECT * FROM audio WHERE Cart_Number = '1002'")("Description"))
+        Assert.True(Import(Path.Combine(ImportDir, "song.wav")))
+        Assert.Equal("song", Cart("1002")("Description"))
     End Sub
 
 End Class

@@ -1,5 +1,17 @@
-''' <summary>Writes 16-bit PCM WAV files of a 440 Hz tone for the import tests.</summary>
+Imports ImportEnginev4.Brasatec.Importers
+
+''' <summary>Writes 16-bit PCM WAV files of a 440 Hz tone for the import tests, and imports them.</summary>
 Module TestAudio
+    ''' <summary>Imports the file as frmMain does.</summary>
+    Public Function Import(ByVal file As String) As Boolean
+        Return New AudioImporter().ImportFile(file)
+    End Function
+
+    ''' <summary>The audio row of a cart number, or Nothing.</summary>
+    Public Function Cart(ByVal number As String) As DataRow
+        Return Row("SELECT * FROM audio WHERE Cart_Number = @p0", number)
+    End Function
+
     ''' <summary>A tone at loud amplitude from loudFrom to loudTo seconds, at quiet amplitude elsewhere.</summary>
     Public Sub MakeWav(ByVal file As String, ByVal seconds As Double, ByVal loudFrom As Double, ByVal loudTo As Double,
                        Optional ByVal loud As Double = 0.5, Optional ByVal quiet As Double = 0,
