@@ -117,7 +117,7 @@ Public Class frmMain
     Private Sub UpdateList2(sString As String)
         If lstboxImport.InvokeRequired Then
             Dim d As New ListCallback2(AddressOf UpdateList2)
-            Me.Invoke(d, New Object() {sString})
+            lstboxImport.Invoke(d, New Object() {sString})
         Else
             lstboxImport.Items.Add(sString)
         End If
@@ -129,7 +129,7 @@ Public Class frmMain
     Private Sub UpdateList(sString As String, DeleteFlag As Boolean)
         If lstboxResults.InvokeRequired Then
             Dim d As New ListCallback1(AddressOf UpdateList)
-            Me.Invoke(d, New Object() {sString, DeleteFlag})
+            lstboxResults.Invoke(d, New Object() {sString, DeleteFlag})
         Else
             If DeleteFlag = False Then
                 If Not lstboxResults.Items.Contains(sString) Then
