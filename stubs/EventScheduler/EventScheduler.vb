@@ -1,5 +1,7 @@
 ' Stand-in for the EventScheduler library, which no registry serves: an interval schedule that
 ' raises OnTrigger at its first run time and then every interval while now lies between from and to.
+' OnTrigger is raised on the thread that added the schedule, posted to the SynchronizationContext that
+' was current in Scheduler.AddSchedule (a Windows Forms program's UI thread); with none, on a timer thread.
 Imports System.Collections.Generic
 Imports System.Threading
 
@@ -14,6 +16,7 @@ Namespace EventScheduler
         Private ReadOnly _From As TimeSpan
         Private ReadOnly _To As TimeSpan
         Private _Timer As Timer
+        Private _Context As SynchronizationContext
 
         ''' <summary>
         ''' From and To hold absolute times as ticks, as the callers build them with New TimeSpan(Now.Ticks).
@@ -27,12 +30,21 @@ Namespace EventScheduler
         End Sub
 
         Friend Sub Start()
+            _Context = SynchronizationContext.Current
             Dim due As Long = Math.Max(0, CLng((_FirstRun - Date.Now).TotalMilliseconds))
             Dim period As Long = If(_IntervalSeconds > 0, _IntervalSeconds * 1000L, Timeout.Infinite)
             _Timer = New Timer(AddressOf Tick, Nothing, due, period)
         End Sub
 
         Private Sub Tick(ByVal state As Object)
+            If _Context Is Nothing Then
+                Raise(Nothing)
+            Else
+                _Context.Post(AddressOf Raise, Nothing)
+            End If
+        End Sub
+
+        Private Sub Raise(ByVal state As Object)
             Dim nowTicks As Long = Date.Now.Ticks
             If nowTicks >= _From.Ticks AndAlso nowTicks <= _To.Ticks Then
                 RaiseEvent OnTrigger(_Name)
