@@ -80,6 +80,7 @@ End Enum
 
         If STREAM_MIXER = 0 Then
             Logger.Info("Unvalid file handle returned " & BASS_GetErrorDescription(Bass.BASS_ErrorGetCode()))
+            Bass.BASS_StreamFree(STREAM_FILE)
             Return Filename
         End If
 
@@ -111,6 +112,7 @@ End Enum
 
         Dim ENC_WAV As New EncoderWAV(STREAM_MIXER)
         Dim OutputFile As String = ""
+        Dim bEncoding As Boolean = False
 
         If My.Settings.Converter_OutputType = 0 Then
             Logger.Info("Writing output file as WAV")
@@ -124,7 +126,7 @@ End Enum
             ENC_WAV.WAV_DefaultOutputExtension = ".WAV"
             ENC_WAV.WAV_EncoderType = BASSChannelType.BASS_CTYPE_STREAM_WAV
             ' No notify callback and not paused, so encoding begins as soon as data is decoded.
-            ENC_WAV.Start(Nothing, IntPtr.Zero, False)
+            bEncoding = ENC_WAV.Start(Nothing, IntPtr.Zero, False)
         ElseIf My.Settings.Converter_OutputType = 1 Then
             Logger.Info("Writing output file as MP3")
             OutputFile = Application.CommonAppDataPath & "\" & Path.GetFileNameWithoutExtension(Filename) & ".mp3"
@@ -134,7 +136,14 @@ End Enum
             ENC_LAME.LAME_Bitrate = My.Settings.Converter_Bitrate
             ENC_LAME.LAME_Mode = EncoderLAME.LAMEMode.Default
             ENC_LAME.LAME_Quality = EncoderLAME.LAMEQuality.Quality
-            ENC_LAME.Start(Nothing, IntPtr.Zero, False)
+            bEncoding = ENC_LAME.Start(Nothing, IntPtr.Zero, False)
+        End If
+
+        ' With no encoder running the original is kept and imported as it is.
+        If bEncoding = False Then
+            Logger.Info("Unable to start the audio encoder " & BASS_GetErrorDescription(Bass.BASS_ErrorGetCode()))
+            Bass.BASS_StreamFree(STREAM_MIXER)
+            Return Filename
         End If
 
         Logger.Info("Decoding all of the audio data")

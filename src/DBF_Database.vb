@@ -13,6 +13,7 @@ Module DBF_Database
 
     Private Function FileWithoutExtension(ByVal FileFullPath As String) As String
         Dim i As Integer = FileFullPath.LastIndexOfAny(".".ToCharArray)
+        If i <= FileFullPath.LastIndexOf("\") Then Return FileFullPath
         Return FileFullPath.Substring(0, i)
     End Function
 
@@ -113,7 +114,7 @@ Module DBF_Database
             sIntro = sIntro.Replace(":", "")
             Return CDbl(sIntro)
         Else
-            Return CDbl("")
+            Return 0
         End If
     End Function
 

@@ -47,6 +47,8 @@ Public Class FileHelper
 
     Public Shared Function FileWithoutExtension(ByVal FileFullPath As String) As String
         Dim i As Integer = FileFullPath.LastIndexOfAny(".".ToCharArray)
+        ' With no dot in the file name the whole input is returned.
+        If i <= FileFullPath.LastIndexOf("\") Then Return FileFullPath
         Return FileFullPath.Substring(0, i)
     End Function
 

@@ -11,7 +11,7 @@ Public Class frmMain
     ''' file is gone, or just before an unknown file is deleted. Failed imports stay and are retried
     ''' on every scan.
     ''' </summary>
-    Dim FileImportList As New ArrayList
+    Dim FileImportList As ArrayList = ArrayList.Synchronized(New ArrayList)
     ''' <summary>
     ''' Set only by RunThroughImports. While True, tmrImport skips its scan and tmrTryAgain skips
     ''' the database ping.
@@ -267,8 +267,8 @@ Public Class frmMain
             Next
 
             ' A new import thread is started on each scan that leaves anything queued, including
-            ' files that failed before.
-            If FileImportList.Count > 0 Then
+            ' files that failed before, unless the last one is still running.
+            If FileImportList.Count > 0 AndAlso (importThread Is Nothing OrElse Not importThread.IsAlive) Then
                 importThread = New Threading.Thread(AddressOf RunThroughImports)
                 importThread.Priority = Threading.ThreadPriority.BelowNormal
                 importThread.Start()
@@ -279,8 +279,8 @@ Public Class frmMain
     End Sub
     Private Sub ImportFile(sFilename As String)
         Logger.Info("ImportFile " & sFilename)
-        ' Unlike the scan, this adds without a Contains check.
-        FileImportList.Add(sFilename)
+        ' Like the scan, this adds only a path that is not queued yet.
+        If Not FileImportList.Contains(sFilename) Then FileImportList.Add(sFilename)
 
     End Sub
     Private Sub RunThroughImports()
@@ -404,6 +404,7 @@ Public Class frmMain
         If IO.File.Exists(Application.StartupPath & "\bass.dll") = False Then
             MsgBox("Could not find bass.dll, quitting application")
             Application.Exit()
+            Return
         End If
         BassNet.Registration("registration@mail.example", "BASS-REGISTRATION-KEY")
         Try

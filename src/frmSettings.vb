@@ -169,10 +169,8 @@ Public Class frmSettings
         If My.Settings.importDirectory.Length > 0 Then
             FolderBrowserDialog1.SelectedPath = My.Settings.importDirectory
         End If
-        FolderBrowserDialog1.ShowDialog()
-        ' The dialog result is not checked. Whatever non-empty SelectedPath the shared dialog
-        ' holds after it closes is copied, including the seeded or previously chosen path.
-        If FolderBrowserDialog1.SelectedPath.Length > 0 Then
+        ' The shared dialog keeps the seeded or previously chosen path, so only OK copies it.
+        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso FolderBrowserDialog1.SelectedPath.Length > 0 Then
             txtImportDirectory.Text = FolderBrowserDialog1.SelectedPath
         End If
     End Sub
@@ -182,8 +180,7 @@ Public Class frmSettings
         If Len(My.Settings.audioDirectory) > 0 Then
             FolderBrowserDialog1.SelectedPath = My.Settings.audioDirectory
         End If
-        FolderBrowserDialog1.ShowDialog()
-        If FolderBrowserDialog1.SelectedPath.Length > 0 Then
+        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso FolderBrowserDialog1.SelectedPath.Length > 0 Then
             txtAudioDirectory.Text = FolderBrowserDialog1.SelectedPath
         End If
     End Sub
@@ -211,8 +208,7 @@ Public Class frmSettings
         If My.Settings.SyncFolder1.Length > 0 Then
             FolderBrowserDialog1.SelectedPath = My.Settings.SyncFolder1
         End If
-        FolderBrowserDialog1.ShowDialog()
-        If FolderBrowserDialog1.SelectedPath.Length > 0 Then
+        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso FolderBrowserDialog1.SelectedPath.Length > 0 Then
             ' Contains compares exact strings, so the same folder typed with different case or a
             ' trailing backslash is added again.
             If Not ListBoxFolders.Items.Contains(FolderBrowserDialog1.SelectedPath) Then
@@ -238,8 +234,7 @@ Public Class frmSettings
         If My.Settings.PlaylistPath.Length > 0 Then
             FolderBrowserDialog1.SelectedPath = My.Settings.PlaylistPath
         End If
-        FolderBrowserDialog1.ShowDialog()
-        If FolderBrowserDialog1.SelectedPath.Length > 0 Then
+        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso FolderBrowserDialog1.SelectedPath.Length > 0 Then
             PlaylistPath.Text = FolderBrowserDialog1.SelectedPath
         End If
     End Sub

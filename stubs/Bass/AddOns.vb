@@ -106,7 +106,12 @@ Namespace Un4seen.Bass.AddOn.Enc
         Public Function Start(ByVal proc As Object, ByVal user As IntPtr, ByVal paused As Boolean) As Boolean
             Dim chan As Channel = Bass.GetChannel(_Handle)
             If chan Is Nothing Then Return False
-            _Writer = New WaveFileWriter(WavePath, New WaveFormat(chan.Format.SampleRate, 16, chan.Format.Channels))
+            ' As the library does, a file that cannot be created is reported by returning False.
+            Try
+                _Writer = New WaveFileWriter(WavePath, New WaveFormat(chan.Format.SampleRate, 16, chan.Format.Channels))
+            Catch ex As Exception
+                Return False
+            End Try
             chan.Processors.Add(Me)
             Return True
         End Function

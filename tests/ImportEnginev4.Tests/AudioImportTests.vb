@@ -5,7 +5,7 @@ Public Class AudioImportTests
         TestEnv.Reset()
         My.Settings.TryCARTChunk = True
         Dim file As String = Path.Combine(ImportDir, "anything.wav")
-        ' Two AUDs timers: the higher-numbered one wins. SEC1 is stored relative to AUDs.
+        ' Two AUDs timers: the higher-numbered one wins. SEC1 is kept as a position in the file.
         MakeWav(file, 3, 0.5, 2.5, cart:=CartChunk("777123", "Cart Artist", "Cart Title", "AUDs", 4410, "SEC1", 110250, "INT", 44100, "AUDs", 22050))
         Assert.True(Import(file))
         Assert.False(IO.File.Exists(file))
@@ -15,8 +15,8 @@ Public Class AudioImportTests
         Assert.Equal("Cart Artist", r("Artist"))
         Assert.Equal(500, r("marker_Start"))
         Assert.Equal(1000, r("marker_Intro"))
-        Assert.Equal(2000, r("marker_Outro"))
-        Assert.Equal("00:01", r("Display_Duration"))
+        Assert.Equal(2500, r("marker_Outro"))
+        Assert.Equal("00:02", r("Display_Duration"))
         Assert.Equal("777123.WAV", r("Audio_FileName"))
         Assert.Equal(Row("SELECT artistID FROM artists WHERE Artist = 'Cart Artist'")("artistID"), r("pkArtistID"))
     End Sub
@@ -74,6 +74,17 @@ Public Class AudioImportTests
         MakeWav(file, 1, 0, 1)
         Assert.True(Import(file))
         Assert.Equal("0042", Cart("0042")("Description"))
+    End Sub
+
+    <Fact>
+    Public Sub FailedMoveEndsTheImportWithoutACart()
+        TestEnv.Reset()
+        My.Settings.audioDirectory = Path.Combine(Root, "missing")
+        Dim file As String = Path.Combine(ImportDir, "song.wav")
+        MakeWav(file, 1, 0, 1)
+        Assert.False(Import(file))
+        Assert.True(IO.File.Exists(file))
+        Assert.Null(Cart("1000"))
     End Sub
 
     <Fact>

@@ -46,4 +46,23 @@ Public Class ConversionTests
         Assert.Equal("1000.MP3", Cart("1000")("Audio_FileName"))
     End Sub
 
+    <Fact>
+    Public Sub EncoderThatCannotStartKeepsTheSource()
+        TestEnv.Reset()
+        My.Settings.Converter_Active = True
+        Dim file As String = Path.Combine(ImportDir, "blocked.wav")
+        MakeWav(file, 1, 0, 1, rate:=48000)
+        ' A folder where the converted file would be written keeps the encoder from starting.
+        Dim output As String = Path.Combine(Application.CommonAppDataPath, "blocked.wav")
+        Directory.CreateDirectory(output)
+        Try
+            Assert.True(Import(file))
+        Finally
+            Directory.Delete(output)
+        End Try
+        Using reader As New WaveFileReader(Path.Combine(AudioDir, "1000.WAV"))
+            Assert.Equal(48000, reader.WaveFormat.SampleRate)
+        End Using
+    End Sub
+
 End Class

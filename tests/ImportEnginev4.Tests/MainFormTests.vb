@@ -39,6 +39,32 @@ Public Class MainFormTests
             Assert.Equal(Not delete, IO.File.Exists(file))
             Assert.Equal(If(delete, "There are 0 file(s) left to import", "There are 1 file(s) left to import"), frm.lstboxImport.Items(frm.lstboxImport.Items.Count - 1))
             Assert.True(WaitFor(Function() frm.lstboxResults.Items.Contains("junk.txt") = Not delete, 5))
+            ' The watcher reporting a path that the scan has queued does not queue it twice.
+            frm.OnCreated(Nothing, New FileSystemEventArgs(WatcherChangeTypes.Created, ImportDir, "junk.txt"))
+            GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.tmrImport, {EventArgs.Empty})
+            Assert.True(WaitFor(Function() frm.lstboxImport.Items.Cast(Of String).Count(Function(s) s.EndsWith("left to import")) = 2, 10))
+            Assert.Equal(If(delete, "There are 0 file(s) left to import", "There are 1 file(s) left to import"), frm.lstboxImport.Items(frm.lstboxImport.Items.Count - 1))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ScanWhileImportingStartsNoSecondImport()
+        TestEnv.Reset()
+        My.Settings.Converter_Active = True
+        For i As Integer = 1 To 3
+            MakeWav(Path.Combine(ImportDir, i & ".wav"), 5, 0, 5)
+        Next
+        DatabaseInterface.dbDisconnect()
+        Dim frm As New frmMain
+        frm.Show()
+        Try
+            ' The minute scan comes while the import that the first scan started is still running.
+            GetType(frmMain).GetMethod("_ScheduleService2_OnTrigger", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {"ImportTry"})
+            Assert.True(WaitFor(Function() Directory.GetFiles(AudioDir).Length = 3 AndAlso frm.lstboxImport.Items.Contains("There are 0 file(s) left to import"), 30))
+            WaitFor(Function() False, 2)
+            Assert.Equal(1, frm.lstboxImport.Items.Cast(Of String).Count(Function(s) s.EndsWith("left to import")))
         Finally
             frm.Close()
         End Try

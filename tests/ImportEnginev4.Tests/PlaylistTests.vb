@@ -13,10 +13,12 @@ Public Class PlaylistTests
         s.DescriptionS = 30 : s.DescriptionL = 20
     End Sub
 
-    Private Shared Function ImportLog(ByVal ParamArray lines As String()) As List(Of XElement)
+    Private ReadOnly Importer As New PlaylistImporter
+
+    Private Function ImportLog(ByVal ParamArray lines As String()) As List(Of XElement)
         Dim file As String = Path.Combine(ImportDir, "day.log")
         IO.File.WriteAllLines(file, lines)
-        Assert.True(New PlaylistImporter().importPlaylistFile(file))
+        Assert.True(Importer.importPlaylistFile(file))
         Assert.False(IO.File.Exists(file))
         Return XDocument.Load(Path.Combine(PlaylistDir, "day.xml")).Root.Elements("Event").ToList()
     End Function
@@ -61,6 +63,12 @@ Public Class PlaylistTests
         Assert.Equal("Log Title", events(0).Element("Description").Value)
         Assert.Equal("", events(1).Element("Artist").Value)
         Assert.Equal(1.0, CDbl(events(1).Element("EventAirTime").Value))
+        ' The same importer again writes only the new file's events, and tells when it has finished.
+        Dim finished As String = Nothing
+        AddHandler Importer.LogImportFinished, Sub(name) finished = name
+        events = ImportLog("11:00:00 + 001000")
+        Assert.Single(events)
+        Assert.Equal(Path.Combine(ImportDir, "day.log"), finished)
     End Sub
 
 End Class

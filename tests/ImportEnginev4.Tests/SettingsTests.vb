@@ -23,6 +23,19 @@ Public Class SettingsTests
         Assert.True(again.chkDetectMarkers.Checked)
         Assert.True(again.RadioMono.Checked)
         Assert.Equal({"/tmp/sync-a"}, again.ListBoxFolders.Items.Cast(Of String).ToArray())
+        ' A cancelled folder browser adds nothing, not even the folder it was started in.
+        My.Settings.SyncFolder1 = Root
+        Dim cancel As New Timer With {.Interval = 500}
+        AddHandler cancel.Tick, Sub()
+                                    cancel.Stop()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) Not TypeOf o Is frmSettings).ToArray()
+                                        f.Close()
+                                    Next
+                                End Sub
+        cancel.Start()
+        again.TabControl1.SelectedTab = again.TabPage3
+        again.btnSyncFolder1.PerformClick()
+        Assert.Equal({"/tmp/sync-a"}, again.ListBoxFolders.Items.Cast(Of String).ToArray())
         again.Close()
     End Sub
 

@@ -241,20 +241,19 @@ Namespace Brasatec.Importers
                 Logger.Info("Existing file check has passed (no existing file with that name exists")
             End If
             Logger.Info("Trying to move the file to the correct location")
-            ' A failed move is only logged. Execution carries on, and the cart record below is
-            ' still written with Audio_FileName set to the new name.
+            ' A failed move ends the import with False, before any cart record is written.
             Try
                 System.IO.File.Move(sFile, sNewFile)
                 Logger.Info("File moved to import location")
             Catch myDirException As System.IO.DirectoryNotFoundException
                 Logger.Info("Directory not found or drive is unmapped" & vbNewLine & myDirException.Message)
-
+                Return False
             Catch myDirException As System.UnauthorizedAccessException
                 Logger.Info("Unauthorized to access the storage path" & vbNewLine & myDirException.Message)
-
+                Return False
             Catch myDirException As System.IO.IOException
                 Logger.Info("IO exception" & myDirException.Message)
-
+                Return False
             End Try
             
             If My.Settings.audioTryToDetect = True Then
@@ -499,6 +498,13 @@ Namespace Brasatec.Importers
                 myCartCmd.Parameters.Add(New OleDbParameter("@marker_Hook5", 0))
                 myCartCmd.Parameters.Add(New OleDbParameter("@Marker4CC", String.Empty))
                 myCartCmd.Parameters.Add(New OleDbParameter("@Marker5CC", String.Empty))
+                ' The UPDATE has @Cart last and no Marker4CC or Marker5CC placeholders.
+                If sCartData.StartsWith("UPDATE") Then
+                    myCartCmd.Parameters.RemoveAt("@Marker5CC")
+                    myCartCmd.Parameters.RemoveAt("@Marker4CC")
+                    myCartCmd.Parameters.RemoveAt("@Cart")
+                    myCartCmd.Parameters.Add(New OleDbParameter("@Cart", sCartNumber))
+                End If
                 Try
                     myCartCmd.ExecuteNonQuery()
                 Catch oex As OleDbException
@@ -605,11 +611,8 @@ Namespace Brasatec.Importers
                     If newCart.Timer6Usage = "SEC1" Then Mix = newCart.Timer6Value / freq
                     If newCart.Timer7Usage = "SEC1" Then Mix = newCart.Timer7Value / freq
                     If newCart.Timer8Usage = "SEC1" Then Mix = newCart.Timer8Value / freq
-                    ' Mix is stored relative to the cue-in point. Example: SEC1 at 7938000 samples
-                    ' and AUDs at 22050 samples, at 44100 Hz, give 180.0 - 0.5 = 179.5 s. With no
-                    ' SEC1 timer, Mix keeps the value passed in (0.0 from ImportFile) and becomes
-                    ' minus CueIn.
-                    Mix = Mix - CueIn
+                    ' Mix stays a position from the start of the file, like CueIn. With no SEC1
+                    ' timer, Mix keeps the value passed in (0.0 from ImportFile).
                     If newCart.Timer1Usage = "INT" Then Intro = newCart.Timer1Value / freq
                     If newCart.Timer2Usage = "INT" Then Intro = newCart.Timer2Value / freq
                     If newCart.Timer3Usage = "INT" Then Intro = newCart.Timer3Value / freq
@@ -642,14 +645,14 @@ Namespace Brasatec.Importers
             DBF_Database.CloseTheDatabaseConnection()
         End Function
         ''' <summary>
-        ''' TagLib reads tags from many formats, not only MP3. A non-empty tag overwrites both
-        ''' artist and title. Exceptions are logged and not rethrown.
+        ''' TagLib reads tags from many formats, not only MP3. A tag with a title overwrites the
+        ''' title, and the artist when it names a performer. Exceptions are logged and not rethrown.
         ''' </summary>
         Private Function readID3Tag(FileName As String, ByRef Artist As String, ByRef Title As String)
             Try
                 Dim MP3File As TagLib.File = TagLib.File.Create(FileName)
                 If MP3File.Tag.IsEmpty = False Then
-                    Artist = MP3File.Tag.FirstPerformer.ToString
+                    Artist = If(MP3File.Tag.FirstPerformer, Artist)
                     Title = MP3File.Tag.Title.ToString
                 End If
             Catch ex As TagLib.CorruptFileException

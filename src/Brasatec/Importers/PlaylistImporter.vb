@@ -5,8 +5,7 @@ Namespace Brasatec.Importers
 
     ''' <summary>
     ''' Builds one XML playlist from a fixed-width schedule file. Items and the last seen hour live
-    ''' on the instance and are never cleared, so a second import on the same object also writes the
-    ''' items from the first.
+    ''' on the instance and are cleared at the start of each import.
     ''' </summary>
     Public Class PlaylistImporter
         'Create new logger
@@ -52,6 +51,9 @@ Namespace Brasatec.Importers
             'Raise event to inform import has started
             RaiseEvent LogImportStarted()
 
+            ThePlaylist.Clear()
+            LastHour = -1
+
             'Read in playlist file
             Logger.Info("Reading every line of the playlist file into an array")
             ' An empty file yields an empty Playlist element, and the source is still deleted.
@@ -78,6 +80,7 @@ Namespace Brasatec.Importers
             'Delete original file
             File.Delete(Filename)
 
+            RaiseEvent LogImportFinished(Filename)
             Return True
 
         End Function

@@ -29,9 +29,9 @@ Module FolderSync
             Dim str As String
             Dim sr As New IO.StreamReader(fs)
             str = sr.ReadLine()
-            sp_ID = New Guid(str)
             sr.Close()
             fs.Close()
+            sp_ID = New Guid(str)
         End If
 
         Return sp_ID
@@ -80,6 +80,7 @@ Module FolderSync
             Logger.Info(ex.Message)
             ' If either folder cannot be scanned, nothing is synchronised and the error is only
             ' logged.
+            If sp_Master IsNot Nothing Then sp_Master.Dispose()
             Exit Sub
         End Try
 
@@ -92,6 +93,8 @@ Module FolderSync
             sp_slave.DetectChanges()
         Catch ex As Exception
             Logger.Info(ex.Message)
+            sp_Master.Dispose()
+            If sp_slave IsNot Nothing Then sp_slave.Dispose()
             Exit Sub
         End Try
 
