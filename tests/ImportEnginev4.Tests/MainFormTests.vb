@@ -37,13 +37,14 @@ Public Class MainFormTests
         Try
             Assert.True(WaitFor(Function() frm.lstboxImport.Items.Cast(Of String).Any(Function(s) s.EndsWith("left to import")), 10))
             Assert.Equal(Not delete, IO.File.Exists(file))
-            Assert.Equal(If(delete, "There are 0 file(s) left to import", "There are 1 file(s) left to import"), frm.lstboxImport.Items(frm.lstboxImport.Items.Count - 1))
+            Dim left As String = If(delete, "There are 0 file(s) left to import", "There are 1 file(s) left to import")
+            Assert.Equal(left, frm.lstboxImport.Items(frm.lstboxImport.Items.Count - 1))
             Assert.True(WaitFor(Function() frm.lstboxResults.Items.Contains("junk.txt") = Not delete, 5))
             ' The watcher reporting a path that the scan has queued does not queue it twice.
             frm.OnCreated(Nothing, New FileSystemEventArgs(WatcherChangeTypes.Created, ImportDir, "junk.txt"))
             GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.tmrImport, {EventArgs.Empty})
             Assert.True(WaitFor(Function() frm.lstboxImport.Items.Cast(Of String).Count(Function(s) s.EndsWith("left to import")) = 2, 10))
-            Assert.Equal(If(delete, "There are 0 file(s) left to import", "There are 1 file(s) left to import"), frm.lstboxImport.Items(frm.lstboxImport.Items.Count - 1))
+            Assert.Equal(left, frm.lstboxImport.Items(frm.lstboxImport.Items.Count - 1))
         Finally
             frm.Close()
         End Try
