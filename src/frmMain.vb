@@ -467,12 +467,12 @@ Public Class frmMain
         End Try
     End Sub
     ''' <summary>
-    ''' The ping is done only for DatabaseType 0, the MySQL connection. A sync is also started here
+    ''' The ping is done only for the MySQL database type. A sync is also started here
     ''' whenever none is running, in addition to the "Interval" schedule.
     ''' </summary>
     Private Sub tmrTryAgain_Tick(sender As Object, e As EventArgs) Handles tmrTryAgain.Tick
         If bIsImporting = False Then
-            If My.Settings.DatabaseType = 0 Then
+            If My.Settings.DatabaseType = DBType.MySQL Then
                 If DatabaseInterface._db_MySql.Ping = False Then
                     Logger.Debug("Lost connection to MySQL database (ping failed), reconnecting")
                     DatabaseInterface.dbConnect()

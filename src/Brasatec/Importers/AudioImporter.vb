@@ -292,10 +292,10 @@ Namespace Brasatec.Importers
                         ' Create and artist, using the default informatio
                         Logger.Debug("Creating new artist (" & sArtistName & ")")
                         Dim myArtistCMD As String = "INSERT INTO Artists (Artist, LastPlay_Date, LastPlay_Time, Image_Filename, Artist_Seperation, ArtistType) VALUES(@Artist, @LastPlayDate, @LastPlayTime, @Image, @Seperation, @Type)"
-                        ' DatabaseType selects the connection: 0 uses _db_MySql, 1 uses _db_MSSQL
-                        ' and 2 uses _db_Access. Any other value writes nothing, and ImportFile
+                        ' DatabaseType selects the connection: MySQL uses _db_MySql, MSSQL uses _db_MSSQL
+                        ' and Access uses _db_Access. Any other value writes nothing, and ImportFile
                         ' then returns True.
-                        If My.Settings.DatabaseType = 0 Then
+                        If My.Settings.DatabaseType = DBType.MySQL Then
 
                             Dim myArtistDataCommand As MySqlCommand = New MySqlCommand(myArtistCMD, _db_MySql)
                             myArtistDataCommand.Parameters.Add(New MySqlParameter("@Artist", sArtistName))
@@ -310,7 +310,7 @@ Namespace Brasatec.Importers
                                 Logger.DebugException(msqlexception.Message, msqlexception)
                             End Try
                         End If
-                        If My.Settings.DatabaseType = 1 Then
+                        If My.Settings.DatabaseType = DBType.MSSQL Then
 
                             Dim myArtistDataCommand As SqlCommand = New SqlCommand(myArtistCMD, _db_MSSQL)
                             myArtistDataCommand.Parameters.Add(New SqlParameter("@Artist", sArtistName))
@@ -325,7 +325,7 @@ Namespace Brasatec.Importers
                                 Logger.DebugException(sqlException.Message, sqlException)
                             End Try
                         End If
-                        If My.Settings.DatabaseType = 2 Then
+                        If My.Settings.DatabaseType = DBType.Access Then
 
                             Dim myArtistDataCommand As OleDbCommand = New OleDbCommand(myArtistCMD, _db_Access)
                             ' OleDb binds by position, so these Add calls must stay in the same
@@ -374,7 +374,7 @@ Namespace Brasatec.Importers
                 sCartData = "INSERT INTO Audio (Cart_Number, Description, pkArtistID, Artist, Display_Duration, Category, Sub_Category, Start_Date, Kill_Date, LastUpdate, LastPlay, Volume, Copyright, Audio_FileName, Image_Filename, Text_Filename, cart_Text, cart_Colour, cart_EditStatus, cart_Status, cart_LoopMode, cart_Ending, marker_Start, marker_Intro, marker_Outro, marker_Hook4, marker_Hook5, Marker4CC, Marker5CC) VALUES (@Cart, @Description, @pkArtistID, @Artist, @Display_Duration, @Category, @Sub_Category, @Start_Date, @Kill_Date, @LastUpdate, @LastPlay, @Volume, @Copyright, @Audio_FileName, @Image_Filename, @Text_Filename, @cart_Text, @cart_Colour, @cart_EditStatus, @cart_Status, @cart_LoopMode, @cart_Ending, @marker_Start, @marker_Intro, @marker_Outro, @marker_Hook4, @marker_Hook5, @Marker4CC, @Marker5CC)"
 
             End If
-            If My.Settings.DatabaseType = 0 Then
+            If My.Settings.DatabaseType = DBType.MySQL Then
 
                 Dim myCartCmd As MySqlCommand = New MySqlCommand(sCartData, _db_MySql)
                 myCartCmd.Parameters.Add(New MySqlParameter("@Cart", sCartNumber))
@@ -422,7 +422,7 @@ Namespace Brasatec.Importers
                     Return False
                 End Try
             End If
-            If My.Settings.DatabaseType = 1 Then
+            If My.Settings.DatabaseType = DBType.MSSQL Then
 
                 Dim myCartCmd As SqlCommand = New SqlCommand(sCartData, _db_MSSQL)
                 myCartCmd.Parameters.Add(New SqlParameter("@Cart", sCartNumber))
@@ -462,7 +462,7 @@ Namespace Brasatec.Importers
                     Return False
                 End Try
             End If
-            If My.Settings.DatabaseType = 2 Then
+            If My.Settings.DatabaseType = DBType.Access Then
                 Dim myCartCmd As OleDbCommand = New OleDbCommand(sCartData, _db_Access)
                 ' OleDb binds parameters by position, not by name, so the order of these Add calls
                 ' has to follow the order of the placeholders in sCartData. The MySQL and SQL
