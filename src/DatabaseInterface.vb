@@ -279,7 +279,6 @@ Module DatabaseInterface
     Public Function GetCartRecord(CartNumber As String) As CartData
 
         Dim Data As New DataSet
-        Dim Cart As New SmartSQL
 
 
         Dim sqlCode As String
@@ -614,9 +613,7 @@ Module DatabaseInterface
 
                 If data.Tables(0).Rows.Count = 1 Then
 
-                    Dim artistRecord = data.Tables(0).Rows(0)
-
-                    Return artistRecord.Item("artistID")
+                    Return data.Tables(0).Rows(0).Item("artistID")
                 Else
                     Logger.Debug("No artist records returned")
                     Return -1 ' not in db - does not exist returns error code "-1"
@@ -661,23 +658,20 @@ Module DatabaseInterface
         If _DatabaseType = DBType.MySQL Then
             ' This method has no Try, so any error from ExecuteNonQuery reaches the caller.
             ' Compare executeSQLCommand, which logs and continues.
-            Dim _mySQL As New MySql.Data.MySqlClient.MySqlCommand
-            _mySQL = _db_MySql.CreateCommand
+            Dim _mySQL As MySqlCommand = _db_MySql.CreateCommand
             _mySQL.CommandType = CommandType.Text
             _mySQL.CommandText = sSQL
             _mySQL.ExecuteNonQuery()
         ElseIf _DatabaseType = DBType.MSSQL Then
             ' The whole text is sent as one command. GO is a batch separator used by client tools,
             ' not T-SQL, so a script containing it fails here.
-            Dim _mySQL As New SqlCommand
-            _mySQL = _db_MSSQL.CreateCommand
+            Dim _mySQL As SqlCommand = _db_MSSQL.CreateCommand
 
             _mySQL.CommandType = CommandType.Text
             _mySQL.CommandText = sSQL
             _mySQL.ExecuteNonQuery()
         ElseIf _DatabaseType = DBType.Access Then
-            Dim _dataCommand As New OleDbCommand
-            _dataCommand = _db_Access.CreateCommand
+            Dim _dataCommand As OleDbCommand = _db_Access.CreateCommand
             _dataCommand.CommandType = CommandType.Text
             _dataCommand.CommandText = sSQL
             _dataCommand.ExecuteNonQuery()

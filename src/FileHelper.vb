@@ -9,7 +9,7 @@ Public Class FileHelper
     Public Shared Function FileInUse(ByVal sFile As String) As Boolean
         If File.Exists(sFile) Then
             Try
-                Dim F As Short = CShort(FreeFile())
+                Dim F As Integer = FreeFile()
                 ' Asking for an exclusive read-write lock fails if any other handle has the file
                 ' open, and that failure is the in-use signal.
                 FileOpen(F, sFile, OpenMode.Binary, OpenAccess.ReadWrite, _

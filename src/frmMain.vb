@@ -285,10 +285,9 @@ Public Class frmMain
     End Sub
     Private Sub RunThroughImports()
         Logger.Info("RunThroughImports")
-        Dim DirList As New ArrayList
         ' The loop walks this copy because Remove calls on FileImportList inside a For Each over
         ' the same ArrayList would throw InvalidOperationException.
-        DirList = FileImportList.Clone
+        Dim DirList As ArrayList = FileImportList.Clone
         bIsImporting = True
 
         Try
@@ -410,7 +409,7 @@ Public Class frmMain
         Try
             ' Device 0 is the BASS "no sound" device, so no output device is opened, at the sample
             ' rate from Converter_SampleRate.
-            Bass.BASS_Init(0, CInt(My.Settings.Converter_SampleRate), BASSInit.BASS_DEVICE_DEFAULT, Me.Handle)
+            Bass.BASS_Init(0, My.Settings.Converter_SampleRate, BASSInit.BASS_DEVICE_DEFAULT, Me.Handle)
             ' Plugins placed next to the executable are loaded here.
             Bass.BASS_PluginLoadDirectory(Application.StartupPath)
         Catch ex As Exception
@@ -418,7 +417,6 @@ Public Class frmMain
         End Try
 
         If My.Settings.importDirectory.Length = 0 Then
-            Dim myNewForm = New frmSettings
             frmSettings.ShowDialog()
         End If
 

@@ -140,10 +140,6 @@ Namespace Brasatec.Importers
             Logger.Info("Import Audio File " & AudioFile)
             Dim sFile As String = AudioFile
             Dim sCartNumber As String = ""
-            Dim bTagFigureOut As Boolean = False
-            Dim bCartFigureOut As Boolean = False
-            Dim bIntroFigureOut As Boolean = False
-            Dim bOutroFigureOut As Boolean = False
 
             Logger.Info("Checking if database connection is active")
             ' Reconnects before any file checks so the database is reachable for the artist and

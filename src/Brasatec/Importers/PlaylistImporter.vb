@@ -106,7 +106,7 @@ Namespace Brasatec.Importers
                     Dim TimeMarker As New PlayListItem
                     TimeMarker.Guid = Guid.NewGuid.ToString()
                     ' For example, hour 7 gives "07:00:00".
-                    TimeMarker.StartTime = Convert.ToString(Format(Hour, "00") & ":00:00")
+                    TimeMarker.StartTime = Format(Hour, "00") & ":00:00"
                     TimeMarker.CartNumber = ""
                     ' Status 6 marks exact time markers, both inserted and "E" lines. All other
                     ' items keep -1.
