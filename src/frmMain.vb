@@ -73,7 +73,7 @@ Public Class frmMain
     ''' example, 15 minutes gives 900. "ImportTry" fires after 10 seconds and then repeats every 60.
     ''' Both run from now until 100 years ahead.
     ''' </summary>
-    Private Sub SetupEventScheduelr()
+    Private Sub SetupEventScheduler()
         'load schedule
         Me._ScheduleService = New IntervalSchedule("Interval", Date.Now.AddMinutes(1), My.Settings.UtilityMinutes * 60, New TimeSpan(Now.Ticks), New TimeSpan(Now.AddYears(100).Ticks))
         Me._ScheduleService2 = New IntervalSchedule("ImportTry", Date.Now.AddSeconds(10), 60, New TimeSpan(Now.Ticks), New TimeSpan(Now.AddYears(100).Ticks))
@@ -441,7 +441,7 @@ Public Class frmMain
         ' The watcher starts before the first scan, so files arriving during the scan are still
         ' queued.
         FlushSyncIDFiles()
-        SetupEventScheduelr()
+        SetupEventScheduler()
         StartFileSystemWatcher()
         LoadAlreadyExistingFilesToArray()
         ' Interval is 60000 ms, so the ping and the sync check run once a minute.

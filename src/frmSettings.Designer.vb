@@ -69,7 +69,7 @@ Partial Class frmSettings
         Me.txtUsername = New System.Windows.Forms.TextBox()
         Me.txtPassword = New System.Windows.Forms.TextBox()
         Me.TabPage5 = New System.Windows.Forms.TabPage()
-        Me.txtMSSQL_trusted = New System.Windows.Forms.CheckBox()
+        Me.chkMSSQL_trusted = New System.Windows.Forms.CheckBox()
         Me.Label14 = New System.Windows.Forms.Label()
         Me.Label15 = New System.Windows.Forms.Label()
         Me.Label16 = New System.Windows.Forms.Label()
@@ -108,8 +108,8 @@ Partial Class frmSettings
         Me.btnTMImport = New System.Windows.Forms.Button()
         Me.Label33 = New System.Windows.Forms.Label()
         Me.txtTMDbPath = New System.Windows.Forms.TextBox()
-        Me.comboCartChunk = New System.Windows.Forms.CheckBox()
-        Me.comboID3Tag = New System.Windows.Forms.CheckBox()
+        Me.chkCartChunk = New System.Windows.Forms.CheckBox()
+        Me.chkID3Tag = New System.Windows.Forms.CheckBox()
         Me.Label24 = New System.Windows.Forms.Label()
         Me.comboFilenameOrder = New System.Windows.Forms.ComboBox()
         Me.TabPage9 = New System.Windows.Forms.TabPage()
@@ -624,7 +624,7 @@ Partial Class frmSettings
         '
         'TabPage5
         '
-        Me.TabPage5.Controls.Add(Me.txtMSSQL_trusted)
+        Me.TabPage5.Controls.Add(Me.chkMSSQL_trusted)
         Me.TabPage5.Controls.Add(Me.Label14)
         Me.TabPage5.Controls.Add(Me.Label15)
         Me.TabPage5.Controls.Add(Me.Label16)
@@ -641,15 +641,15 @@ Partial Class frmSettings
         Me.TabPage5.Text = "MSSQL Settings"
         Me.TabPage5.UseVisualStyleBackColor = True
         '
-        'txtMSSQL_trusted
+        'chkMSSQL_trusted
         '
-        Me.txtMSSQL_trusted.AutoSize = True
-        Me.txtMSSQL_trusted.Location = New System.Drawing.Point(98, 83)
-        Me.txtMSSQL_trusted.Name = "txtMSSQL_trusted"
-        Me.txtMSSQL_trusted.Size = New System.Drawing.Size(124, 17)
-        Me.txtMSSQL_trusted.TabIndex = 20
-        Me.txtMSSQL_trusted.Text = "Trusted connection?"
-        Me.txtMSSQL_trusted.UseVisualStyleBackColor = True
+        Me.chkMSSQL_trusted.AutoSize = True
+        Me.chkMSSQL_trusted.Location = New System.Drawing.Point(98, 83)
+        Me.chkMSSQL_trusted.Name = "chkMSSQL_trusted"
+        Me.chkMSSQL_trusted.Size = New System.Drawing.Size(124, 17)
+        Me.chkMSSQL_trusted.TabIndex = 20
+        Me.chkMSSQL_trusted.Text = "Trusted connection?"
+        Me.chkMSSQL_trusted.UseVisualStyleBackColor = True
         '
         'Label14
         '
@@ -956,8 +956,8 @@ Partial Class frmSettings
         Me.TabPage8.Controls.Add(Me.btnTMImport)
         Me.TabPage8.Controls.Add(Me.Label33)
         Me.TabPage8.Controls.Add(Me.txtTMDbPath)
-        Me.TabPage8.Controls.Add(Me.comboCartChunk)
-        Me.TabPage8.Controls.Add(Me.comboID3Tag)
+        Me.TabPage8.Controls.Add(Me.chkCartChunk)
+        Me.TabPage8.Controls.Add(Me.chkID3Tag)
         Me.TabPage8.Controls.Add(Me.Label24)
         Me.TabPage8.Controls.Add(Me.comboFilenameOrder)
         Me.TabPage8.Location = New System.Drawing.Point(4, 22)
@@ -1018,25 +1018,25 @@ Partial Class frmSettings
         Me.txtTMDbPath.Size = New System.Drawing.Size(232, 20)
         Me.txtTMDbPath.TabIndex = 9
         '
-        'comboCartChunk
+        'chkCartChunk
         '
-        Me.comboCartChunk.AutoSize = True
-        Me.comboCartChunk.Location = New System.Drawing.Point(146, 162)
-        Me.comboCartChunk.Name = "comboCartChunk"
-        Me.comboCartChunk.Size = New System.Drawing.Size(186, 17)
-        Me.comboCartChunk.TabIndex = 3
-        Me.comboCartChunk.Text = "Attempt to detect Cart Chunk tags"
-        Me.comboCartChunk.UseVisualStyleBackColor = True
+        Me.chkCartChunk.AutoSize = True
+        Me.chkCartChunk.Location = New System.Drawing.Point(146, 162)
+        Me.chkCartChunk.Name = "chkCartChunk"
+        Me.chkCartChunk.Size = New System.Drawing.Size(186, 17)
+        Me.chkCartChunk.TabIndex = 3
+        Me.chkCartChunk.Text = "Attempt to detect Cart Chunk tags"
+        Me.chkCartChunk.UseVisualStyleBackColor = True
         '
-        'comboID3Tag
+        'chkID3Tag
         '
-        Me.comboID3Tag.AutoSize = True
-        Me.comboID3Tag.Location = New System.Drawing.Point(146, 125)
-        Me.comboID3Tag.Name = "comboID3Tag"
-        Me.comboID3Tag.Size = New System.Drawing.Size(175, 17)
-        Me.comboID3Tag.TabIndex = 2
-        Me.comboID3Tag.Text = "Attempt to detect MP3 ID3 tags"
-        Me.comboID3Tag.UseVisualStyleBackColor = True
+        Me.chkID3Tag.AutoSize = True
+        Me.chkID3Tag.Location = New System.Drawing.Point(146, 125)
+        Me.chkID3Tag.Name = "chkID3Tag"
+        Me.chkID3Tag.Size = New System.Drawing.Size(175, 17)
+        Me.chkID3Tag.TabIndex = 2
+        Me.chkID3Tag.Text = "Attempt to detect MP3 ID3 tags"
+        Me.chkID3Tag.UseVisualStyleBackColor = True
         '
         'Label24
         '
@@ -1500,7 +1500,7 @@ Partial Class frmSettings
     Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
     Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
     Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
-    Friend WithEvents txtMSSQL_trusted As System.Windows.Forms.CheckBox
+    Friend WithEvents chkMSSQL_trusted As System.Windows.Forms.CheckBox
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents Label16 As System.Windows.Forms.Label
@@ -1532,8 +1532,8 @@ Partial Class frmSettings
     Friend WithEvents TabPage8 As System.Windows.Forms.TabPage
     Friend WithEvents comboFilenameOrder As System.Windows.Forms.ComboBox
     Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents comboCartChunk As System.Windows.Forms.CheckBox
-    Friend WithEvents comboID3Tag As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCartChunk As System.Windows.Forms.CheckBox
+    Friend WithEvents chkID3Tag As System.Windows.Forms.CheckBox
     Friend WithEvents TabPage9 As System.Windows.Forms.TabPage
     Friend WithEvents PlaylistPath As System.Windows.Forms.TextBox
     Friend WithEvents ButtonPlaylistPath As System.Windows.Forms.Button

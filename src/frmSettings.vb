@@ -22,7 +22,7 @@ Public Class frmSettings
         chkRefreshMarkers.Checked = My.Settings.audioRefreshMarkersOnOverwrite
         txtMSSQL_host.Text = My.Settings.MSSQLServer
         txtMSSQL_database.Text = My.Settings.MSSQLDatabase
-        txtMSSQL_trusted.Checked = My.Settings.MSSQLTrusted
+        chkMSSQL_trusted.Checked = My.Settings.MSSQLTrusted
         txtMSSQL_username.Text = My.Settings.MSSQLUsername
         txtMSSQL_password.Text = My.Settings.MSSQLPassword
         txtAccessDatabasePath.Text = My.Settings.accessDatabasePath
@@ -46,8 +46,8 @@ Public Class frmSettings
         End If
         CheckDeleteUnknowns.Checked = My.Settings.DeleteUnknownFileTypes
         comboFilenameOrder.SelectedIndex = My.Settings.TitleArtistOrder
-        comboID3Tag.Checked = My.Settings.TryID3
-        comboCartChunk.Checked = My.Settings.TryCARTChunk
+        chkID3Tag.Checked = My.Settings.TryID3
+        chkCartChunk.Checked = My.Settings.TryCARTChunk
         txtExcel.Text = My.Settings.RMExcelFile
         PlaylistPath.Text = My.Settings.PlaylistPath
         StartTimeStart.Text = My.Settings.StartTimeS
@@ -107,7 +107,7 @@ Public Class frmSettings
         My.Settings.RMExcelFile = txtExcel.Text
         My.Settings.MSSQLServer = txtMSSQL_host.Text
         My.Settings.MSSQLDatabase = txtMSSQL_database.Text
-        My.Settings.MSSQLTrusted = txtMSSQL_trusted.Checked
+        My.Settings.MSSQLTrusted = chkMSSQL_trusted.Checked
         My.Settings.MSSQLUsername = txtMSSQL_username.Text
         My.Settings.MSSQLPassword = txtMSSQL_password.Text
         My.Settings.accessDatabasePath = txtAccessDatabasePath.Text
@@ -125,8 +125,8 @@ Public Class frmSettings
         End If
         My.Settings.TMCent_DBPath = txtTMDbPath.Text
         My.Settings.TitleArtistOrder = comboFilenameOrder.SelectedIndex
-        My.Settings.TryID3 = comboID3Tag.Checked
-        My.Settings.TryCARTChunk = comboCartChunk.Checked
+        My.Settings.TryID3 = chkID3Tag.Checked
+        My.Settings.TryCARTChunk = chkCartChunk.Checked
         My.Settings.PlaylistPath = PlaylistPath.Text
         My.Settings.StartTimeS = StartTimeStart.Text
         My.Settings.StartTimeL = StartTimeLength.Text
